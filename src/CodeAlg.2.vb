@@ -203,6 +203,41 @@ Partial Module CodeAlg
             .Zavershit()
         End With
     End Sub
+    Public Sub Окно10Результат_цены0_Click(sender As Object, e As System.EventArgs) Handles Окно10Результат_цены0.Click
+        If RunProj.isINITIALIZATED Then
+            Exit Sub
+        End If
+        With New PropertysSobyt(Окно10Результат_цены0.MyObj, e, Nothing, "Клик")
+            ' The price a litre is the converted purchase plus both indices and the mark-up; a
+            ' kilogram costs that divided by the density.
+            RunProj.GetObjFromUniqName("Окно1.цена общая за л").Props.Text = ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.Результат перевода в Л").Props.Text)) + ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.индекс км").Props.Text)) + ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.индекс объема").Props.Text)) + ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.Наценка").Props.Text))
+            RunProj.GetObjFromUniqName("Окно1.цена общая за кг").Props.Text = ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.цена общая за л").Props.Text)) / ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.Плотность").Props.Text))
+            .Zavershit()
+        End With
+    End Sub
+    Public Sub Окно10Сброс0_Click(sender As Object, e As System.EventArgs) Handles Окно10Сброс0.Click
+        If RunProj.isINITIALIZATED Then
+            Exit Sub
+        End If
+        With New PropertysSobyt(Окно10Сброс0.MyObj, e, Nothing, "Клик")
+            RunProj.GetObjFromUniqName("Окно1.Ввод стоимости закупки").Props.Text = ""
+            RunProj.GetObjFromUniqName("Окно1.Плотность").Props.Text = ""
+            RunProj.GetObjFromUniqName("Окно1.Результат перевода в Л").Props.Text = ""
+            RunProj.GetObjFromUniqName("Окно1.индекс км").Props.Text = ""
+            RunProj.GetObjFromUniqName("Окно1.индекс объема").Props.Text = ""
+            RunProj.GetObjFromUniqName("Окно1.Наценка").Props.Text = ""
+            RunProj.GetObjFromUniqName("Окно1.цена общая за л").Props.Text = ""
+            RunProj.GetObjFromUniqName("Окно1.цена общая за кг").Props.Text = ""
+            RunProj.GetObjFromUniqName("Окно1.Москва").Props.Backcolor = "серебряный"
+            RunProj.GetObjFromUniqName("Окно1.от 30 до 70 км").Props.Backcolor = "серебряный"
+            RunProj.GetObjFromUniqName("Окно1.от 70 и более").Props.Backcolor = "серебряный"
+            RunProj.GetObjFromUniqName("Окно1.менее 5000л").Props.Backcolor = "серебряный"
+            RunProj.GetObjFromUniqName("Окно1.от5 до11").Props.Backcolor = "серебряный"
+            RunProj.GetObjFromUniqName("Окно1.от 11 до 20").Props.Backcolor = "серебряный"
+            RunProj.GetObjFromUniqName("Окно1.более 20").Props.Backcolor = "серебряный"
+            .Zavershit()
+        End With
+    End Sub
 #End Region
 
 End Module
