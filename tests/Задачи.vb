@@ -9,11 +9,11 @@ Public Class Задачи
     Public Sub Старт_строит_окна()
         Dim окно = Объект("Рассчитать").FindForm()
         Assert.Equal(36, окно.Controls.Count)
-        For Each объект As Control In окно.Controls
-            Assert.Same(объект, Объект(объект.Name))
-            Assert.True(объект.Visible, объект.Name)
+        For Each элемент As Control In окно.Controls
+            Assert.Same(элемент, Объект(элемент.Name))
+            Assert.True(элемент.Visible, элемент.Name)
             For Each другой As Control In окно.Controls
-                Assert.True(объект Is другой OrElse Not объект.Bounds.IntersectsWith(другой.Bounds), объект.Name & " / " & другой.Name)
+                Assert.True(элемент Is другой OrElse Not элемент.Bounds.IntersectsWith(другой.Bounds), элемент.Name & " / " & другой.Name)
             Next
         Next
         Assert.False(_Полезные_объекты0_Полезные_объекты0.Visible)
