@@ -95,10 +95,7 @@ End Class
 
 ''' <summary>A utility object of the window "_Полезные объекты", registered under the name it is given.</summary>
 Public Class PoleznieObj
-    Public ReadOnly Name As String
-
     Public Sub New(name As String)
-        Me.Name = name
         RunProj.AddObj("_Полезные объекты." & name, Me)
     End Sub
 End Class
