@@ -210,8 +210,9 @@ Partial Module CodeAlg
         With New PropertysSobyt(Окно10Результат_цены0.MyObj, e, Nothing, "Клик")
             ' The price a litre is the converted purchase plus both indices and the mark-up; a
             ' kilogram costs that divided by the density.
-            RunProj.GetObjFromUniqName("Окно1.цена общая за л").Props.Text = ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.Результат перевода в Л").Props.Text)) + ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.индекс км").Props.Text)) + ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.индекс объема").Props.Text)) + ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.Наценка").Props.Text))
-            RunProj.GetObjFromUniqName("Окно1.цена общая за кг").Props.Text = ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.цена общая за л").Props.Text)) / ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.Плотность").Props.Text))
+            Dim цена_за_л = ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.Результат перевода в Л").Props.Text)) + ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.индекс км").Props.Text)) + ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.индекс объема").Props.Text)) + ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.Наценка").Props.Text))
+            RunProj.GetObjFromUniqName("Окно1.цена общая за л").Props.Text = цена_за_л
+            RunProj.GetObjFromUniqName("Окно1.цена общая за кг").Props.Text = цена_за_л / ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.Плотность").Props.Text))
             .Zavershit()
         End With
     End Sub
