@@ -1,5 +1,5 @@
 ''' <summary>
-''' The run-time objects that src/CodeAlg.vb and src/CodeAlg.2.vb use: the control classes, their
+''' The run-time objects that src/CodeAlg.vb and src/CodeAlg.Handlers.vb use: the control classes, their
 ''' Props, the registry of objects by unique name, the running event, and the helper functions.
 ''' </summary>
 Public Class runProps
