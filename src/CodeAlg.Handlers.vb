@@ -104,7 +104,7 @@ Partial Module CodeAlg
         ' control means updating every string that refers to it.
         With New PropertysSobyt(Окно10Рассчитать0.MyObj, e, Nothing, "Клик")
             ' The result is the purchase figure times the density, e.g. 50 and 0,84 give 42.
-            RunProj.GetObjFromUniqName("Окно1.Результат перевода в Л").Props.Text = ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.Ввод стоимости закупки").Props.Text)) * ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.Плотность").Props.Text))
+            RunProj.GetObjFromUniqName("Окно1.Результат перевода в Л").Props.Text = ToDouble(RunProj.GetObjFromUniqName("Окно1.Ввод стоимости закупки").Props.Text) * ToDouble(RunProj.GetObjFromUniqName("Окно1.Плотность").Props.Text)
             .Zavershit()
         End With
     End Sub
@@ -210,9 +210,9 @@ Partial Module CodeAlg
         With New PropertysSobyt(Окно10Результат_цены0.MyObj, e, Nothing, "Клик")
             ' The price a litre is the converted purchase plus both indices and the mark-up; a
             ' kilogram costs that divided by the density.
-            Dim цена_за_л = ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.Результат перевода в Л").Props.Text)) + ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.индекс км").Props.Text)) + ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.индекс объема").Props.Text)) + ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.Наценка").Props.Text))
+            Dim цена_за_л = ToDouble(RunProj.GetObjFromUniqName("Окно1.Результат перевода в Л").Props.Text) + ToDouble(RunProj.GetObjFromUniqName("Окно1.индекс км").Props.Text) + ToDouble(RunProj.GetObjFromUniqName("Окно1.индекс объема").Props.Text) + ToDouble(RunProj.GetObjFromUniqName("Окно1.Наценка").Props.Text)
             RunProj.GetObjFromUniqName("Окно1.цена общая за л").Props.Text = цена_за_л
-            RunProj.GetObjFromUniqName("Окно1.цена общая за кг").Props.Text = цена_за_л / ToDouble(CStr(RunProj.GetObjFromUniqName("Окно1.Плотность").Props.Text))
+            RunProj.GetObjFromUniqName("Окно1.цена общая за кг").Props.Text = цена_за_л / ToDouble(RunProj.GetObjFromUniqName("Окно1.Плотность").Props.Text)
             .Zavershit()
         End With
     End Sub
