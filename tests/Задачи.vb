@@ -87,12 +87,12 @@ Public Class Задачи
         Dim OnKeyPress = GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         For Each поле In Поля
             Dim набрано = ""
-            For Each клавиша In "1a,5.x" & ChrW(8)
+            For Each клавиша In "1a,5.x" & ControlChars.Back
                 Dim e As New KeyPressEventArgs(клавиша)
                 OnKeyPress.Invoke(Объект(поле), {e})
                 If Not e.Handled Then набрано &= клавиша
             Next
-            Assert.Equal("1,5" & ChrW(8), набрано)
+            Assert.Equal("1,5" & ControlChars.Back, набрано)
         Next
     End Sub
 
